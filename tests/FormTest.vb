@@ -20,11 +20,27 @@ Public MustInherit Class FormTest
     Private ReadOnly mForms As New List(Of Form)
     Private ReadOnly mAnswers As New Queue(Of Action(Of Form))
     Private ReadOnly mAnswered As New List(Of Form)
-    Private WithEvents mTimer As New Timer With {.Interval = 50}
+    Private mFailure As Exception
 
     Protected Sub New()
         File.Delete(SettingsFile)
+        AddHandler Application.Idle, AddressOf AnswerWindows
     End Sub
+
+    ''' <summary>
+    ''' Writes the settings file: 1 kg ←→ 2.2 lb, 1 in ←→ 2.54 cm (selected) and 1 ft ←→ 12 in (not
+    ''' available).
+    ''' </summary>
+    Protected Shared Function SaveRates() As ConvertUnitList
+        Dim list = ConvertUnitList.Load(SettingsFile)
+        list.Add(1D, "kg", 2.2D, "lb")
+        list.Add(1D, "in", 2.54D, "cm")
+        list.Add(1D, "ft", 12D, "in")
+        list.Items(1).Selected = True
+        list.Items(2).IsAvailable = False
+        list.Save()
+        Return list
+    End Function
 
     ''' <summary>
     ''' Shows a new MainForm, so that its Load runs.
@@ -38,27 +54,32 @@ Public MustInherit Class FormTest
 
     ''' <summary>
     ''' Queues one answer for each modal window, in the order they open. ShowDialog and MessageBox.Show
-    ''' block the test, so a timer answers them from inside their own message loops.
+    ''' block the test, so Application.Idle answers them from inside their own message loops.
     ''' </summary>
     Protected Sub Answer(ByVal ParamArray answers As Action(Of Form)())
         For Each a In answers
             mAnswers.Enqueue(a)
         Next
-        mTimer.Start()
     End Sub
 
-    Private Sub mTimer_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles mTimer.Tick
+    Private Sub AnswerWindows(ByVal sender As Object, ByVal e As EventArgs)
         ' A hidden dialog counts again when it is shown again.
         mAnswered.RemoveAll(Function(f) Not f.Visible)
         For Each f In Application.OpenForms.Cast(Of Form)().Where(Function(o) o.Modal AndAlso o.Visible AndAlso Not mAnswered.Contains(o)).ToArray()
             mAnswered.Add(f)
             If Not mForms.Contains(f) Then mForms.Add(f)
             ' A window that no answer expects is cancelled, so that the test fails instead of hanging.
-            If mAnswers.Count = 0 Then
+            Try
+                If mAnswers.Count = 0 Then
+                    f.DialogResult = DialogResult.Cancel
+                Else
+                    mAnswers.Dequeue()(f)
+                End If
+            Catch ex As Exception
+                ' The window is cancelled so that the test goes on, and fails with this in Dispose.
+                mFailure = If(mFailure, ex)
                 f.DialogResult = DialogResult.Cancel
-            Else
-                mAnswers.Dequeue()(f)
-            End If
+            End Try
         Next
     End Sub
 
@@ -81,13 +102,14 @@ Public MustInherit Class FormTest
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        mTimer.Dispose()
+        RemoveHandler Application.Idle, AddressOf AnswerWindows
         For Each f In mForms
             f.Dispose()
         Next
         ' Forms that Mono itself left undisposed are finalized now, while the display is still there.
         GC.Collect()
         GC.WaitForPendingFinalizers()
+        If mFailure IsNot Nothing Then Throw mFailure
         Assert.Empty(mAnswers)
     End Sub
 End Class
