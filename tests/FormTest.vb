@@ -93,6 +93,13 @@ Public MustInherit Class FormTest
     End Function
 
     ''' <summary>
+    ''' The items of メニュー → レート切替.
+    ''' </summary>
+    Protected Shared Function RateMenu(ByVal main As MainForm) As MenuItem()
+        Return main.SelectRateMenuItem.MenuItems.Cast(Of MenuItem)().ToArray()
+    End Function
+
+    ''' <summary>
     ''' Presses the buttons that carry these texts on MainForm's keypad.
     ''' </summary>
     Protected Shared Sub Press(ByVal main As MainForm, ByVal ParamArray keys As String())

@@ -4,10 +4,6 @@ Imports Xunit
 Public Class MainFormTests
     Inherits FormTest
 
-    Private Shared Function RateMenu(ByVal main As MainForm) As MenuItem()
-        Return main.SelectRateMenuItem.MenuItems.Cast(Of MenuItem)().ToArray()
-    End Function
-
     ''' <summary>
     ''' Sends a window message to the input box, as the keyboard does: WM_CHAR goes through the form's
     ''' KeyPress first, since KeyPreview is on.

@@ -55,7 +55,7 @@ Public Class RateEntryFormTests
 
         Assert.Equal({"1kg←→2.2lb", "1in←→2.54cm", "1ft←→12in", "1m←→100cm"}, refused)
         Assert.Equal(Enumerable.Repeat("入力値に誤りがあります。再度入力してください。", 4), messages)
-        Dim menu = main.SelectRateMenuItem.MenuItems.Cast(Of MenuItem)()
+        Dim menu = RateMenu(main)
         Assert.Equal({"1m←→100cm", "1in←→25.4mm", "1ft←→12in"}, menu.Select(Function(m) m.Text))
         ' Replace kept the row's Selected and IsSwap.
         Assert.Equal({False, True, False}, menu.Select(Function(m) m.Checked))
