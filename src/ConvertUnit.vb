@@ -147,7 +147,7 @@ Public Class ConvertUnit
 				Case "Selected"
 					mSelected = [Boolean].Parse(reader.ReadElementContentAsString())
 				Case Else
-					reader.ReadContentAsString()
+					reader.Skip()
 			End Select
 		End While
 		reader.ReadEndElement()

@@ -114,9 +114,10 @@ Public Class RateEntryForm
         Dim selectedIndex As Integer = RateListView.SelectedIndices(0)
 
         cu = CType(RateListView.Items(selectedIndex).Tag, ConvertUnit)
-        ' Builds a new object from the text boxes and carries over IsAvailable, IsSwap and
-        ' Selected from the old one.
+        ' Builds a new object from the text boxes, carries over IsSwap and Selected from the old
+        ' one, and takes IsAvailable from the row's check box.
         cu = MakeConvertUnit(cu)
+        cu.IsAvailable = RateListView.Items(selectedIndex).Checked
 
         RateListView.Items.RemoveAt(selectedIndex)
         RateListView.Items.Insert(selectedIndex, MakeListViewItem(cu))
@@ -175,7 +176,7 @@ Public Class RateEntryForm
 
         mConvertUnitList.Items.Clear()
         ' Row order in the list view becomes the saved order, and check boxes are copied into
-        ' IsAvailable only here.
+        ' IsAvailable.
         For Each lvi In RateListView.Items
             cu = CType(lvi.Tag, ConvertUnit)
             cu.IsAvailable = lvi.Checked
@@ -254,8 +255,8 @@ Public Class RateEntryForm
     ''' <returns></returns>
     ''' <remarks></remarks>
     Private Function CheckRate(ByVal value As String) As Boolean
-        ' "12", "0.5" and "3.25" pass, while "0", "05", ".5", "1." and "-1" fail.
-        Return System.Text.RegularExpressions.Regex.IsMatch(value, "^([1-9][0-9]*(\.[0-9]+)?|0\.[0-9]+)$")
+        ' "12", "0.5" and "3.25" pass, while "0", "0.0", "05", ".5", "1." and "-1" fail.
+        Return System.Text.RegularExpressions.Regex.IsMatch(value, "^([1-9][0-9]*(\.[0-9]+)?|0\.[0-9]*[1-9][0-9]*)$")
     End Function
 
     ''' <summary>

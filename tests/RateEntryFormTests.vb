@@ -30,14 +30,18 @@ Public Class RateEntryFormTests
                        Dim d = DirectCast(f, RateEntryForm)
                        Entry(d, "1", "m", "100", "cm")
                        d.AddButton.PerformClick()
-                       For Each bad In {"05", "1.", "0", ""}
+                       For Each bad In {"05", "1.", "0", "0.0", ""}
                            Entry(d, bad, "m", "100", "cm")
                            d.AddButton.PerformClick()
                        Next
                        refused = Rows(d)
-                       ' [kg, in, ft, m]: in becomes in/mm, m moves up, in/mm down, kg goes, ft is ticked.
+                       ' [kg, in, ft, m]: in becomes in/mm, ft is ticked and replaced, m moves up, in/mm down, kg goes.
                        Pick(d, 1)
                        Entry(d, "1", "in", "25.4", "mm")
+                       d.ReplaceButton.PerformClick()
+                       d.RateListView.Items(2).Checked = True
+                       Pick(d, 2)
+                       Entry(d, "1", "ft", "12", "in")
                        d.ReplaceButton.PerformClick()
                        Pick(d, 3)
                        d.UpButton.PerformClick()
@@ -45,16 +49,15 @@ Public Class RateEntryFormTests
                        d.DownButton.PerformClick()
                        Pick(d, 0)
                        d.DeleteButton.PerformClick()
-                       d.RateListView.Items(2).Checked = True
                        d.OKMenuItem.PerformClick()
                    End Sub
         Dim readMessage = Sub(box As Form) messages.Add(CloseMessage(box))
-        Answer(edit, readMessage, readMessage, readMessage, readMessage)
+        Answer(edit, readMessage, readMessage, readMessage, readMessage, readMessage)
 
         main.EntryRateMenuItem.PerformClick()
 
         Assert.Equal({"1kg←→2.2lb", "1in←→2.54cm", "1ft←→12in", "1m←→100cm"}, refused)
-        Assert.Equal(Enumerable.Repeat("入力値に誤りがあります。再度入力してください。", 4), messages)
+        Assert.Equal(Enumerable.Repeat("入力値に誤りがあります。再度入力してください。", 5), messages)
         Dim menu = RateMenu(main)
         Assert.Equal({"1m←→100cm", "1in←→25.4mm", "1ft←→12in"}, menu.Select(Function(m) m.Text))
         ' Replace kept the row's Selected and IsSwap.

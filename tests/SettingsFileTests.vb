@@ -24,6 +24,10 @@ Public Class SettingsFileTests
     Public Sub MissingOrBrokenFileLoadsEmptyAndIsOverwritten()
         Assert.Empty(ConvertUnitList.Load(SettingsFile).Items)
 
+        ' An element the unit doesn't know is skipped.
+        File.WriteAllText(SettingsFile, "<ConvertUnitList><ConvertUnit><BaseRate>2</BaseRate><Note>x</Note><BaseUnitName>m</BaseUnitName></ConvertUnit></ConvertUnitList>")
+        Assert.Equal("m", ConvertUnitList.Load(SettingsFile).Items.Single().BaseUnitName)
+
         File.WriteAllText(SettingsFile, "<ConvertUnitList><ConvertUnit><BaseRate>x</BaseRate></ConvertUnit></ConvertUnitList>")
         Dim list = ConvertUnitList.Load(SettingsFile)
         Assert.Empty(list.Items)
