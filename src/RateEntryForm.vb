@@ -209,22 +209,22 @@ Public Class RateEntryForm
     ''' <returns></returns>
     ''' <remarks></remarks>
     Private Function MakeConvertUnit(Optional ByVal cu As ConvertUnit = Nothing) As ConvertUnit
-        Dim checkCu As ConvertUnit              '整合性チェック用
+        Dim newCu As ConvertUnit                '新しい変換情報
 
-        checkCu = New ConvertUnit
+        newCu = New ConvertUnit
         ' Callers run InputCheck first, so the text is a plain positive decimal when CDec parses
         ' it.
-        checkCu.BaseRate = CDec(BaseRateTextBox.Text)
-        checkCu.BaseUnitName = BaseUnitNameTextBox.Text
-        checkCu.ResultRate = CDec(ResultRateTextBox.Text)
-        checkCu.ResultUnitName = ResultUnitNameTextBox.Text
+        newCu.BaseRate = CDec(BaseRateTextBox.Text)
+        newCu.BaseUnitName = BaseUnitNameTextBox.Text
+        newCu.ResultRate = CDec(ResultRateTextBox.Text)
+        newCu.ResultUnitName = ResultUnitNameTextBox.Text
         If cu IsNot Nothing Then
-            checkCu.IsAvailable = cu.IsAvailable
-            checkCu.IsSwap = cu.IsSwap
-            checkCu.Selected = cu.Selected
+            newCu.IsAvailable = cu.IsAvailable
+            newCu.IsSwap = cu.IsSwap
+            newCu.Selected = cu.Selected
         End If
 
-        Return checkCu
+        Return newCu
     End Function
 
     ''' <summary>
