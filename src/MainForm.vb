@@ -62,7 +62,7 @@ Public Class MainForm
         Select Case e.KeyChar
             ' Left unhandled so the text box deletes the character itself, while every key not
             ' listed is swallowed. KeyPreview lets the form see keys before the text box.
-            Case Chr(8)       ' バックスペース
+            Case ControlChars.Back  ' バックスペース
 
             Case "0"c To "9"c   ' 数字
                 SetTextBox(e.KeyChar.ToString)
